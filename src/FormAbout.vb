@@ -1,0 +1,3 @@
+Public Class FormAbout
+
+End Class
