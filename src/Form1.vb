@@ -1172,7 +1172,7 @@ Public Class Form1
             End If
         End If
 
-        LBLIST.Items.Add("Scanning to the display started")
+        LBLIST.Items.Add("Scanning to the clipboard started")
         LBLIST.SelectedIndex = LBLIST.Items.Count - 1
         m_bClipboard = True
         m_bDisplay = False

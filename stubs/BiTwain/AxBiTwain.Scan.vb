@@ -66,8 +66,10 @@ Partial Public Class AxBiTwain
         Return If(files.Length > 0, files(0), Nothing)
     End Function
 
+    ''' <summary>The page's size in inches, at 96 dpi where the file gives no resolution.</summary>
     Private Shared Function PageArea(ByVal page As Image) As RectangleF
-        Return New RectangleF(0, 0, page.Width / page.HorizontalResolution, page.Height / page.VerticalResolution)
+        Dim rDpi As Single = If(page.HorizontalResolution > 0, page.HorizontalResolution, 96)
+        Return New RectangleF(0, 0, page.Width / rDpi, page.Height / rDpi)
     End Function
 
     ''' <summary>A handle to the scan area (left, top, right, bottom) in the current units.</summary>

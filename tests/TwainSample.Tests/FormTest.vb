@@ -6,7 +6,7 @@ Imports System.Threading
 ''' <summary>
 ''' Runs Form1 as a user does: a shown window, clicks on its buttons, and the modal dialogs it
 ''' opens answered in turn by a timer. The scanner's pages are three page images, 2 by 3 inches at
-''' 100 dpi, in the folder that TWAIN_PAGES names.
+''' 96 dpi, in the folder that TWAIN_PAGES names.
 ''' </summary>
 Public MustInherit Class FormTest
     Protected m_Form As Form1
@@ -18,14 +18,14 @@ Public MustInherit Class FormTest
     <SetUp()> Public Sub StartProgram()
         m_szFolder = Path.Combine(Path.GetTempPath(), "twain-test-" + Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(m_szFolder, "pages"))
-        For Each page As Color In New Color() {Color.Red, Color.Lime, Color.Blue}
-            Using bmp As New Bitmap(200, 300)
-                bmp.SetResolution(100, 100)
+        Dim colours As Color() = {Color.Red, Color.Lime, Color.Blue}
+        For Each page As Color In colours
+            Using bmp As New Bitmap(192, 288)
                 Using g As Graphics = Graphics.FromImage(bmp)
                     g.Clear(Color.White)
-                    g.FillRectangle(New SolidBrush(page), 100, 0, 100, 100)
+                    g.FillRectangle(New SolidBrush(page), 96, 0, 96, 96)
                 End Using
-                bmp.Save(Path.Combine(m_szFolder, "pages", "page" + page.Name + ".png"), ImageFormat.Png)
+                bmp.Save(Path.Combine(m_szFolder, "pages", Array.IndexOf(colours, page).ToString() + ".png"), ImageFormat.Png)
             End Using
         Next
         Environment.SetEnvironmentVariable("TWAIN_PAGES", Path.Combine(m_szFolder, "pages"))
@@ -57,7 +57,7 @@ Public MustInherit Class FormTest
         For Each f As Form In Application.OpenForms
             If f.Modal And f.Visible And Not m_Answered.Contains(f) And m_Answers.Count > 0 Then
                 m_Answered.Add(f)
-                m_Answers.Dequeue()(f)
+                f.BeginInvoke(m_Answers.Dequeue(), f)
                 Exit For
             End If
         Next
@@ -102,6 +102,7 @@ Public MustInherit Class FormTest
     Protected Function ScanDialog(ByVal szFile As String, ByVal szLeft As String, ByVal szTop As String, ByVal szRight As String, ByVal szBottom As String) As Action(Of Form)
         Return Sub(f)
                    Dim dlg As FormScan = CType(f, FormScan)
+                   dlg.CHKUI.Checked = False
                    If szFile IsNot Nothing Then dlg.EDTFILE.Text = szFile
                    dlg.EDTLEFT.Text = szLeft
                    dlg.EDTTOP.Text = szTop
