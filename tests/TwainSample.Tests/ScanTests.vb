@@ -94,4 +94,24 @@ Public Class ScanTests
         Assert.That(Log().Last(), Does.Contain(Path.Combine(m_szFolder, "missing")).And.Not.Contain(vbLf).And.Not.Contain(vbCr))
         Assert.That(Log(), Has.No.Member("Scanning to file finished successfully"))
     End Sub
+
+    <Test()> Public Sub TheScanAreaIsInTheCurrentUnitsAndMustStayOnTheGlass()
+        Dim szOffered As String() = Nothing, szFile As String = Path.Combine(m_szFolder, "pixels.png")
+        m_Form.RBFILE.Checked = True
+        SetCapability("ICAP_UNITS", "5")
+        SetCapability("ICAP_IMAGEFILEFORMAT", "7")
+        Answer(Sub(f)
+                   szOffered = New String() {CType(f, FormScan).EDTRIGHT.Text, CType(f, FormScan).EDTBOTTOM.Text, CType(f, FormScan).MEASUREMENT.Text}
+                   ScanDialog(szFile, "0", "0", "50", "100")(f)
+               End Sub)
+        m_Form.BTNSCAN.PerformClick()
+        Assert.AreEqual(New String() {"200", "300", "Pixel"}, szOffered)
+        Using img As New Bitmap(szFile)
+            Assert.AreEqual(New Size(50, 100), img.Size)
+        End Using
+
+        Answer(ScanDialog(szFile, "0", "0", "250", "100"))
+        m_Form.BTNSCAN.PerformClick()
+        Assert.That(Log(), Has.Member("Setting scan area failed"))
+    End Sub
 End Class
