@@ -72,14 +72,15 @@ Partial Public Class AxBiTwain
         Return New RectangleF(0, 0, page.Width / rDpi, page.Height / rDpi)
     End Function
 
+    Private Shared Function GlassArea() As RectangleF
+        Using page As Image = OpenPage(GlassPage())
+            Return PageArea(page)
+        End Using
+    End Function
+
     ''' <summary>A handle to the scan area (left, top, right, bottom) in the current units.</summary>
     Public Function GetScanArea() As Integer
-        Dim area As RectangleF = m_Area, f As Single = UnitsPerInch()
-        If area.IsEmpty Then
-            Using page As Image = OpenPage(GlassPage())
-                area = PageArea(page)
-            End Using
-        End If
+        Dim area As RectangleF = If(m_Area.IsEmpty, GlassArea(), m_Area), f As Single = UnitsPerInch()
         m_iErrorCode = 0
         Return NewHandle(New Single() {area.Left * f, area.Top * f, area.Right * f, area.Bottom * f})
     End Function
@@ -92,10 +93,7 @@ Partial Public Class AxBiTwain
 
     ''' <summary>An area that is empty or leaves the glass is refused.</summary>
     Public Function SetScanArea(ByVal rLeft As Single, ByVal rTop As Single, ByVal rRight As Single, ByVal rBottom As Single) As Integer
-        Dim f As Single = UnitsPerInch(), glass As RectangleF
-        Using page As Image = OpenPage(GlassPage())
-            glass = PageArea(page)
-        End Using
+        Dim f As Single = UnitsPerInch(), glass As RectangleF = GlassArea()
         glass.Inflate(0.005F, 0.005F)
         Dim area As RectangleF = RectangleF.FromLTRB(rLeft / f, rTop / f, rRight / f, rBottom / f)
         If area.Width > 0 And area.Height > 0 And glass.Contains(area) Then
