@@ -137,7 +137,7 @@ Partial Public Class AxBiTwain
                 If bMultiPage Then
                     pages.Add(bmp)
                 ElseIf bFile Then
-                    WriteImage(New Bitmap() {bmp}, NumberedFile(FileAcquire, n), nCompression)
+                    WriteImage(bmp, NumberedFile(FileAcquire, n), nCompression)
                 End If
                 If bBatch Then RaiseEvent BatchPageDone(Me, New _DBiTwainEvents_BatchPageDoneEvent(NewHandle(bmp)))
             Loop
@@ -198,7 +198,7 @@ Partial Public Class AxBiTwain
     End Sub
 
     ''' <summary>Writes through a FileStream, so MONO_IOMAP maps a Windows path.</summary>
-    Private Sub WriteImage(ByVal pages As Bitmap(), ByVal szFile As String, ByVal nCompression As Integer)
+    Private Sub WriteImage(ByVal bmp As Bitmap, ByVal szFile As String, ByVal nCompression As Integer)
         Dim format As ImageFormat
         Select Case CInt(m_Current.Find(DataSource.ICAP_IMAGEFILEFORMAT).Current)
             Case 2
@@ -208,11 +208,11 @@ Partial Public Class AxBiTwain
             Case 7
                 format = ImageFormat.Png
             Case Else
-                WriteTiff(pages, szFile, nCompression)
+                WriteTiff(New Bitmap() {bmp}, szFile, nCompression)
                 Exit Sub
         End Select
         Using fs As New FileStream(szFile, FileMode.Create)
-            pages(0).Save(fs, format)
+            bmp.Save(fs, format)
         End Using
     End Sub
 
