@@ -314,7 +314,7 @@ Public Class FormBatchScan
             Case "CCITT Group 4"
                 Comp = TWQC_COMPRESSION.TWQC_COMPRESSION_CCITT4
             Case "JPEG"
-                Comp = TWQC_COMPRESSION.TWQC_COMPRESSION_JPEG2000Lossless
+                Comp = TWQC_COMPRESSION.TWQC_COMPRESSION_JPEG
         End Select
         Return Comp
     End Function

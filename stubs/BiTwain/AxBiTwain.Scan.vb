@@ -15,9 +15,12 @@ Partial Public Class AxBiTwain
     Private m_nBatchCompression As Integer
     Private m_bKeepDialogOpen As Boolean
 
-    ''' <summary>TIFF compressions of the TWQC values that SetBatchScanImageCompression takes.</summary>
+    ''' <summary>
+    ''' TIFF compressions of the TWQC values that SetBatchScanImageCompression takes. The TIFF
+    ''' encoder has no JPEG 2000, so 8 writes no compression.
+    ''' </summary>
     Private Shared ReadOnly TiffCompressions As Compression() = {Compression.NONE, Compression.PACKBITS, Compression.LZW, _
-        Compression.LZW, Compression.CCITTRLE, Compression.CCITTFAX3, Compression.CCITTFAX3, Compression.CCITTFAX4, Compression.JPEG}
+        Compression.LZW, Compression.CCITTRLE, Compression.CCITTFAX3, Compression.CCITTFAX3, Compression.CCITTFAX4, Compression.NONE, Compression.JPEG}
 
     ''' <summary>The driver's own dialog does not exist here, so the flag has no other effect.</summary>
     Public Sub SetKeepTwainScanDialogOpen(ByVal bKeepOpen As Boolean)

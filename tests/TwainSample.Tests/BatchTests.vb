@@ -44,12 +44,13 @@ Public Class BatchTests
         Assert.AreEqual(1, PageCount(Path.Combine(m_szFolder, "page3.tif")))
     End Sub
 
-    <Test()> Public Sub SoftwareBatchAppliesTheChosenCompression()
-        Dim szFile As String = Path.Combine(m_szFolder, "lzw.tif")
+    <TestCase("LZW", Compression.LZW), TestCase("JPEG", Compression.JPEG)>
+    Public Sub SoftwareBatchAppliesTheChosenCompression(ByVal szCompression As String, ByVal comp As Compression)
+        Dim szFile As String = Path.Combine(m_szFolder, "compressed.tif")
         SelectSource(1)
-        Batch(m_Form.RBSWBATCH, szFile, "1", False, "LZW")
+        Batch(m_Form.RBSWBATCH, szFile, "1", False, szCompression)
         Using tif As Tiff = Tiff.Open(szFile, "r")
-            Assert.AreEqual(Compression.LZW, tif.GetField(TiffTag.COMPRESSION)(0).Value)
+            Assert.AreEqual(comp, tif.GetField(TiffTag.COMPRESSION)(0).Value)
         End Using
     End Sub
 
