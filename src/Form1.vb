@@ -75,6 +75,7 @@ Public Class Form1
             End Select
             BiTwain.Action = 3
             Me.Close()
+            Exit Sub
         End If
 
         szSourceName = BiTwain.GetSystemDefaultDS
@@ -445,12 +446,12 @@ Public Class Form1
                     EDTSET.Focus()
                     Exit Sub
                 End If
-            Case 7 'TWTY_FIX32
-                'Value is double
+            Case Else 'TWTY_FIX32, TWTY_FRAME and any other type sent as a number
+                'Value is single
                 Try
                     ' Parsing uses the current culture, so the decimal separator follows the
-                    ' user's regional settings.
-                    System.Convert.ToDouble(EDTSET.Text)
+                    ' user's regional settings. The text must fit a Single, as it is sent below.
+                    System.Convert.ToSingle(EDTSET.Text)
                 Catch
                     MessageBox.Show("You must enter a numeric value.", "TWAIN Sample", _
                     MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -470,7 +471,7 @@ Public Class Form1
             Else
                 szValue = EDTSET.Text
             End If
-            ' Convert.ToSingle also uses the current culture, the same as the double check above.
+            ' Convert.ToSingle also uses the current culture, the same as the checks above.
             rc = BiTwain.SetCapabilityOneNumValue(capID, 6, System.Convert.ToSingle(szValue))
         Else
             rc = BiTwain.SetCapabilityOneStrValue(capID, 6, EDTSET.Text)
@@ -676,6 +677,7 @@ Public Class Form1
                     LBVALUES.Items.Add("Step: " + System.Convert.ToString(BiTwain.GetStepValueFromRange(CLng(hCapValues))))
                     LBVALUES.Items.Add("Current Value: " + System.Convert.ToString(BiTwain.GetCurrentValueFromRange(CLng(hCapValues))))
                     LBVALUES.Items.Add("Default Value: " + System.Convert.ToString(BiTwain.GetDefaultValueFromRange(CLng(hCapValues))))
+                    BiTwain.ReleaseData(CLng(hCapValues))
                     LBLIST.Items.Add("Getting operation of " + LBCAPS.Text + " succeded")
                     LBLIST.SelectedIndex = LBLIST.Items.Count - 1
                 Else

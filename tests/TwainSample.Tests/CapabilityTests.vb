@@ -92,7 +92,7 @@ Public Class CapabilityTests
         Dim captions As New List(Of String)
         For Each test As String() In New String()() {New String() {"CAP_XFERCOUNT", ""}, New String() {"CAP_XFERCOUNT", "two"}, _
                                                      New String() {"CAP_XFERCOUNT", "1.5"}, New String() {"CAP_AUTOFEED", "yes"}, _
-                                                     New String() {"ICAP_BRIGHTNESS", "bright"}}
+                                                     New String() {"ICAP_BRIGHTNESS", "bright"}, New String() {"ICAP_BRIGHTNESS", "1e39"}}
             Dim nLog As Integer = Log().Length
             Answer(Sub(f)
                        captions.Add(f.Text)
@@ -101,7 +101,7 @@ Public Class CapabilityTests
             SetCapability(test(0), test(1))
             Assert.AreEqual(nLog, Log().Length, test(0) + " " + test(1))
         Next
-        Assert.AreEqual(Enumerable.Repeat("TWAIN Sample", 5), captions)
+        Assert.AreEqual(Enumerable.Repeat("TWAIN Sample", 6), captions)
 
         SetCapability("CAP_AUTOFEED", "True")
         m_Form.BTNGET.PerformClick()
