@@ -123,7 +123,7 @@ Public Class Form1
         Dim hArray As Integer, i As Integer
         Dim capID As String
 
-        hArray = CInt(BiTwain.GetCapabilityArray(4101, 1))
+        hArray = BiTwain.GetCapabilityArray(4101, 1)
         LBCAPS.Items.Clear()
         If (hArray <> 0) Then
 
@@ -600,7 +600,7 @@ Public Class Form1
                 ' You must free any memory handles returned using BiTwain.ReleaseData(hMemory).
                 hCapValues = BiTwain.GetCapabilityEnum(capID, 1)
                 If BiTwain.ErrorCode = 0 Then
-                    currentValue = BiTwain.GetCurrentValueFromEnum(CLng(hCapValues))
+                    currentValue = BiTwain.GetCurrentValueFromEnum(hCapValues)
 
                     ' ErrorCode 1 after reading from the enumeration marks that value as invalid,
                     ' and the loop below still runs.
@@ -610,15 +610,15 @@ Public Class Form1
                         LBVALUES.Items.Add("Current Value: Invalid")
                     End If
 
-                    currentValue = BiTwain.GetDefaultValueFromEnum(CLng(hCapValues))
+                    currentValue = BiTwain.GetDefaultValueFromEnum(hCapValues)
                     If BiTwain.ErrorCode <> 1 Then
                         LBVALUES.Items.Add("Default Value: " + System.Convert.ToString(currentValue))
                     Else
                         LBVALUES.Items.Add("Default Value: Invalid")
                     End If
 
-                    For i = 0 To BiTwain.GetNumOfItemsInEnum(CLng(hCapValues)) - 1
-                        currentValue = BiTwain.GetItemFromEnum(CLng(hCapValues), i)
+                    For i = 0 To BiTwain.GetNumOfItemsInEnum(hCapValues) - 1
+                        currentValue = BiTwain.GetItemFromEnum(hCapValues, i)
                         Try
                             szTextValue = BiTwain.GetTextOfCapValue(capID, System.Convert.ToInt32(currentValue))
                         Catch
@@ -630,7 +630,7 @@ Public Class Form1
                         End If
                     Next i
                     ' The handle is released only after every entry has been read from it.
-                    BiTwain.ReleaseData(CLng(hCapValues))
+                    BiTwain.ReleaseData(hCapValues)
                     LBLIST.Items.Add("Getting operation of " + LBCAPS.Text + " succeded")
                     LBLIST.SelectedIndex = LBLIST.Items.Count - 1
                 Else
@@ -645,8 +645,8 @@ Public Class Form1
                 ' You must free any memory handles returned using BiTwain.ReleaseData(hMemory).
                 hCapValues = BiTwain.GetCapabilityArray(capID, 1)
                 If BiTwain.ErrorCode = 0 Then
-                    For i = 0 To BiTwain.GetNumOfItemsInArray(CLng(hCapValues)) - 1
-                        currentValue = BiTwain.GetItemFromArray(CLng(hCapValues), i)
+                    For i = 0 To BiTwain.GetNumOfItemsInArray(hCapValues) - 1
+                        currentValue = BiTwain.GetItemFromArray(hCapValues, i)
                         Try
                             szTextValue = BiTwain.GetTextOfCapValue(capID, System.Convert.ToInt32(currentValue))
                         Catch
@@ -657,7 +657,7 @@ Public Class Form1
                             LBVALUES.Items.Add("[" + System.Convert.ToString(i) + "] " + System.Convert.ToString(currentValue))
                         End If
                     Next i
-                    BiTwain.ReleaseData(CLng(hCapValues))
+                    BiTwain.ReleaseData(hCapValues)
                     LBLIST.Items.Add("Getting operation of " + LBCAPS.Text + " succeded")
                     LBLIST.SelectedIndex = LBLIST.Items.Count - 1
                 Else
@@ -672,12 +672,12 @@ Public Class Form1
                 hCapValues = BiTwain.GetCapabilityRange(capID, 1)
                 If BiTwain.ErrorCode = 0 Then
                     ' All five range values come from the same handle.
-                    LBVALUES.Items.Add("Minimum Value: " + System.Convert.ToString(BiTwain.GetMinValueFromRange(CLng(hCapValues))))
-                    LBVALUES.Items.Add("Maximum Value: " + System.Convert.ToString(BiTwain.GetMaxValueFromRange(CLng(hCapValues))))
-                    LBVALUES.Items.Add("Step: " + System.Convert.ToString(BiTwain.GetStepValueFromRange(CLng(hCapValues))))
-                    LBVALUES.Items.Add("Current Value: " + System.Convert.ToString(BiTwain.GetCurrentValueFromRange(CLng(hCapValues))))
-                    LBVALUES.Items.Add("Default Value: " + System.Convert.ToString(BiTwain.GetDefaultValueFromRange(CLng(hCapValues))))
-                    BiTwain.ReleaseData(CLng(hCapValues))
+                    LBVALUES.Items.Add("Minimum Value: " + System.Convert.ToString(BiTwain.GetMinValueFromRange(hCapValues)))
+                    LBVALUES.Items.Add("Maximum Value: " + System.Convert.ToString(BiTwain.GetMaxValueFromRange(hCapValues)))
+                    LBVALUES.Items.Add("Step: " + System.Convert.ToString(BiTwain.GetStepValueFromRange(hCapValues)))
+                    LBVALUES.Items.Add("Current Value: " + System.Convert.ToString(BiTwain.GetCurrentValueFromRange(hCapValues)))
+                    LBVALUES.Items.Add("Default Value: " + System.Convert.ToString(BiTwain.GetDefaultValueFromRange(hCapValues)))
+                    BiTwain.ReleaseData(hCapValues)
                     LBLIST.Items.Add("Getting operation of " + LBCAPS.Text + " succeded")
                     LBLIST.SelectedIndex = LBLIST.Items.Count - 1
                 Else
@@ -790,7 +790,7 @@ Public Class Form1
         ' With "view image" checked, the DIB handle goes to the image window and is not released
         ' here. Otherwise it is released here.
         If (e.hDibOutput > 0) And (CHKVIEWIMAGE.Checked) Then
-            ShowScannedImage(CInt(e.hDibOutput))
+            ShowScannedImage(e.hDibOutput)
         ElseIf e.hDibOutput > 0 Then
             BiTwain.ReleaseData(e.hDibOutput)
         End If
