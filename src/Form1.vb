@@ -1077,8 +1077,6 @@ Public Class Form1
     End Sub
 
     Private Sub ScanToDisplay(ByVal rLeft As Single, ByVal rTop As Single, ByVal rRight As Single, ByVal rBottom As Single, ByVal bUI As Boolean)
-        Dim res As Integer
-
         If bUI Then
             BiTwain.EnableUI = 1 ' Show user interface
         Else
@@ -1089,8 +1087,8 @@ Public Class Form1
         If Not bUI Then
             ' Scanning from memory. User interface is not displayed.
             ' Set current scan area.
-            res = BiTwain.SetScanArea(rLeft, rTop, rRight, rBottom)
-            ' Success is judged by ErrorCode, and the value returned into res is not used.
+            BiTwain.SetScanArea(rLeft, rTop, rRight, rBottom)
+            ' Success is judged by ErrorCode.
             If BiTwain.ErrorCode = 0 Then
                 LBLIST.Items.Add("Setting scan area succeded")
                 LBLIST.SelectedIndex = LBLIST.Items.Count - 1
@@ -1115,8 +1113,6 @@ Public Class Form1
     End Sub
 
     Private Sub ScanToFile(ByVal szFile As String, ByVal rLeft As Single, ByVal rTop As Single, ByVal rRight As Single, ByVal rBottom As Single, ByVal bUI As Boolean)
-        Dim res As Integer
-
         If bUI Then
             BiTwain.EnableUI = 1 ' Show user interface
         Else
@@ -1126,7 +1122,7 @@ Public Class Form1
         If Not bUI Then
             ' Scanning from memory. User interface is not displayed.
             ' Set current scan area.
-            res = BiTwain.SetScanArea(rLeft, rTop, rRight, rBottom)
+            BiTwain.SetScanArea(rLeft, rTop, rRight, rBottom)
             If BiTwain.ErrorCode = 0 Then
                 LBLIST.Items.Add("Setting scan area succeded")
                 LBLIST.SelectedIndex = LBLIST.Items.Count - 1
@@ -1153,8 +1149,6 @@ Public Class Form1
     End Sub
 
     Private Sub ScanToClp(ByVal rLeft As Single, ByVal rTop As Single, ByVal rRight As Single, ByVal rBottom As Single, ByVal bUI As Boolean)
-        Dim res As Integer
-
         If bUI Then
             BiTwain.EnableUI = 1 ' Show user interface
         Else
@@ -1164,7 +1158,7 @@ Public Class Form1
         If Not bUI Then
             ' Scanning from memory. User interface is not displayed.
             ' Set current scan area.
-            res = BiTwain.SetScanArea(rLeft, rTop, rRight, rBottom)
+            BiTwain.SetScanArea(rLeft, rTop, rRight, rBottom)
             If BiTwain.ErrorCode = 0 Then
                 LBLIST.Items.Add("Setting scan area succeded")
                 LBLIST.SelectedIndex = LBLIST.Items.Count - 1
@@ -1256,7 +1250,7 @@ Public Class Form1
         If Not bUI Then
             ' Scanning from memory. User interface is not displayed.
             ' Set current scan area.
-            rc = BiTwain.SetScanArea(rLeft, rTop, rRight, rBottom)
+            BiTwain.SetScanArea(rLeft, rTop, rRight, rBottom)
             If BiTwain.ErrorCode = 0 Then
                 LBLIST.Items.Add("Setting scan area succeded")
                 LBLIST.SelectedIndex = LBLIST.Items.Count - 1
@@ -1358,7 +1352,7 @@ Public Class Form1
         If Not bUI Then
             ' Scanning from memory. User interface is not displayed.
             ' Set current scan area.
-            rc = BiTwain.SetScanArea(rLeft, rTop, rRight, rBottom)
+            BiTwain.SetScanArea(rLeft, rTop, rRight, rBottom)
             If BiTwain.ErrorCode = 0 Then
                 LBLIST.Items.Add("Setting scan area succeded")
                 LBLIST.SelectedIndex = LBLIST.Items.Count - 1
