@@ -121,16 +121,16 @@ Public Class Form1
     ''' </summary>
     Private Function FillCapabilityListBox() As Integer
         Dim hArray As Integer, i As Integer
-        Dim capID As String
+        Dim szCapName As String
 
         hArray = BiTwain.GetCapabilityArray(4101, 1)
         LBCAPS.Items.Clear()
         If (hArray <> 0) Then
 
             For i = 0 To BiTwain.GetNumOfItemsInArray(hArray) - 1
-                capID = BiTwain.GetNameOfCapability(System.Convert.ToInt32(BiTwain.GetItemFromArray(hArray, i)))
+                szCapName = BiTwain.GetNameOfCapability(System.Convert.ToInt32(BiTwain.GetItemFromArray(hArray, i)))
                 ' Entries with an empty name are skipped.
-                If capID <> "" Then LBCAPS.Items.Add(capID)
+                If szCapName <> "" Then LBCAPS.Items.Add(szCapName)
             Next
         End If
         BiTwain.ReleaseData(hArray)
@@ -208,14 +208,14 @@ Public Class Form1
     ''' to it. A type code outside 0 to 12 leaves the previous type text in place.
     ''' </summary>
     Private Sub LBCAPS_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LBCAPS.SelectedIndexChanged
-        Dim hCapID As Integer, capContainer As Integer, capType As Integer
+        Dim capID As Integer, capContainer As Integer, capType As Integer
 
         LBVALUES.Items.Clear()
         EDTSET.Text = ""
         BOX.Text = LBCAPS.Text
 
-        hCapID = BiTwain.GetIDOfCapability(LBCAPS.Text)
-        capType = BiTwain.GetTypeOfCapability(hCapID)
+        capID = BiTwain.GetIDOfCapability(LBCAPS.Text)
+        capType = BiTwain.GetTypeOfCapability(capID)
         Select Case capType
 
             Case 0
@@ -245,7 +245,7 @@ Public Class Form1
             Case 12
                 STTYPE.Text = "string 255 byte"
         End Select
-        capContainer = GetContainer(hCapID, BiTwain.GetContainerOfCapability(hCapID, 0))
+        capContainer = GetContainer(capID, BiTwain.GetContainerOfCapability(capID, 0))
         Select Case capContainer
             Case 1
                 STCONTAINER.Text = "ONE VALUE"
@@ -260,7 +260,7 @@ Public Class Form1
                 LBLIST.SelectedIndex = LBLIST.Items.Count - 1
         End Select
 
-        SetBtnsState(hCapID, capContainer)
+        SetBtnsState(capID, capContainer)
     End Sub
 
     ''' <summary>
@@ -367,7 +367,7 @@ Public Class Form1
     ''' </summary>
     Private Sub BTNSET_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSET.Click
         ' This array represents the operation to set capability.
-        Dim charLen As Integer, capID As Integer, rc As Integer, isString As Boolean, typeCap As Integer
+        Dim charLen As Integer, capID As Integer, rc As Integer, isString As Boolean, capType As Integer
         Dim szValue As String
 
         charLen = EDTSET.Text.Length
@@ -383,8 +383,8 @@ Public Class Form1
             Exit Sub
         End If
 
-        typeCap = BiTwain.GetTypeOfCapability(capID)
-        Select Case typeCap
+        capType = BiTwain.GetTypeOfCapability(capID)
+        Select Case capType
             Case 9
                 isString = True
                 ' The limits allow at most 33, 64, 128, 255 and 1024 characters for types 9 to 13.
@@ -461,7 +461,7 @@ Public Class Form1
         End Select
 
         If Not isString Then
-            If typeCap = 6 Then
+            If capType = 6 Then
                 ' Booleans are sent as 0 or 1, e.g. "True" becomes 1.
                 If EDTSET.Text.ToUpper() = "FALSE" Then
                     szValue = "0"
@@ -496,7 +496,7 @@ Public Class Form1
 
     Private Sub BTNGETDEFAULT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNGETDEFAULT.Click
         ' This member gets the capability's default power-on value.
-        Dim rc As String, capID As Integer, szTextValue As String = ""
+        Dim szValue As String, capID As Integer, szTextValue As String = ""
 
         capID = BiTwain.GetIDOfCapability(LBCAPS.Text)
 
@@ -504,19 +504,19 @@ Public Class Form1
 
         ' Operation 3 reads the default value, and operation 2 in BTNGETCURRENT_Click reads the
         ' current one. The result comes back as text.
-        rc = BiTwain.GetCapabilityOneValue(capID, 3)
+        szValue = BiTwain.GetCapabilityOneValue(capID, 3)
 
         If BiTwain.ErrorCode = 0 Then
             Try
                 ' GetTextOfCapValue gives a name for a numeric value. If the text is not an Int32
                 ' or no name exists, the raw value is shown.
-                szTextValue = BiTwain.GetTextOfCapValue(capID, System.Convert.ToInt32(rc))
+                szTextValue = BiTwain.GetTextOfCapValue(capID, System.Convert.ToInt32(szValue))
             Catch
             End Try
             If szTextValue.Length > 0 Then
                 LBVALUES.Items.Add("Default Value: " + szTextValue)
             Else
-                LBVALUES.Items.Add("Default Value: " + rc)
+                LBVALUES.Items.Add("Default Value: " + szValue)
             End If
             LBLIST.Items.Add("Getting default value of " + LBCAPS.Text + " succeded")
             LBLIST.SelectedIndex = LBLIST.Items.Count - 1
@@ -529,23 +529,23 @@ Public Class Form1
 
     Private Sub BTNGETCURRENT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNGETCURRENT.Click
         ' This member gets the capability's current value.
-        Dim rc As String, capID As Integer, szTextValue As String = ""
+        Dim szValue As String, capID As Integer, szTextValue As String = ""
 
         capID = BiTwain.GetIDOfCapability(LBCAPS.Text)
 
         LBVALUES.Items.Clear()
 
-        rc = BiTwain.GetCapabilityOneValue(capID, 2)
+        szValue = BiTwain.GetCapabilityOneValue(capID, 2)
 
         If BiTwain.ErrorCode = 0 Then
             Try
-                szTextValue = BiTwain.GetTextOfCapValue(capID, System.Convert.ToInt32(rc))
+                szTextValue = BiTwain.GetTextOfCapValue(capID, System.Convert.ToInt32(szValue))
             Catch
             End Try
             If szTextValue.Length > 0 Then
                 LBVALUES.Items.Add("Current Value: " + szTextValue)
             Else
-                LBVALUES.Items.Add("Current Value: " + rc)
+                LBVALUES.Items.Add("Current Value: " + szValue)
             End If
             LBLIST.Items.Add("Getting current value of " + LBCAPS.Text + " succeded")
             LBLIST.SelectedIndex = LBLIST.Items.Count - 1
@@ -559,7 +559,7 @@ Public Class Form1
 
     Private Sub BTNGET_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNGET.Click
         ' This member represents the operation to get information about capability.
-        Dim hCapValues As Integer, capID As Integer, currentValue As Double, rc As String
+        Dim hCapValues As Integer, capID As Integer, currentValue As Double, szValue As String
         Dim i As Integer, szTextValue As String = "", capContainer As Integer
 
         capID = BiTwain.GetIDOfCapability(LBCAPS.Text)
@@ -575,16 +575,16 @@ Public Class Form1
                 ' Multi-valued elements, such as frames, are returned as a 32 - bit memory handle which can be
                 ' cast and locked into different structures depending on the corresponding capability. 
                 ' You must free any memory handles returned using BiTwain.ReleaseData(hMemory).
-                rc = BiTwain.GetCapabilityOneValue(capID, 1)
+                szValue = BiTwain.GetCapabilityOneValue(capID, 1)
                 If BiTwain.ErrorCode = 0 Then
                     Try
-                        szTextValue = BiTwain.GetTextOfCapValue(capID, System.Convert.ToInt32(rc))
+                        szTextValue = BiTwain.GetTextOfCapValue(capID, System.Convert.ToInt32(szValue))
                     Catch
                     End Try
                     If szTextValue.Length > 0 Then
                         LBVALUES.Items.Add(szTextValue)
                     Else
-                        LBVALUES.Items.Add(rc)
+                        LBVALUES.Items.Add(szValue)
                     End If
                     LBLIST.Items.Add("Getting operation of " + LBCAPS.Text + " succeded")
                     LBLIST.SelectedIndex = LBLIST.Items.Count - 1
@@ -1187,19 +1187,19 @@ Public Class Form1
     ''' logged.
     ''' </summary>
     Private Sub SoftwareBatchScanning(ByVal szFile As String, ByVal rLeft As Single, ByVal rTop As Single, ByVal rRight As Single, ByVal rBottom As Single, ByVal bUI As Boolean, ByVal MultiPage As Boolean, ByVal NumOfPages As Integer, ByVal ImageComp As Integer)
-        Dim rc As Integer, feederreturnCode As Boolean, strResult As String
+        Dim rc As Integer, bFeederEnabled As Boolean, strResult As String
 
         ' If feeder is inactive, activate feeder and check error code.
         ' If feeder is active, do not call BiTwain.SetCapabilityOneNumValue() function and check error code for
         ' setting active state.
-        feederreturnCode = BiTwain.GetFeederEnabled
+        bFeederEnabled = BiTwain.GetFeederEnabled
         If BiTwain.ErrorCode <> 0 Then
             LBLIST.Items.Add("Getting current value of CAP_FEEDERENABLED failed. Error: " + _
             BiTwain.GetErrorString(BiTwain.ErrorCode))
             LBLIST.SelectedIndex = LBLIST.Items.Count - 1
             Exit Sub
         End If
-        If Not feederreturnCode Then
+        If Not bFeederEnabled Then
             rc = BiTwain.SetFeederEnable(True)
             If rc <> 0 Then
                 LBLIST.Items.Add("Setting current value of CAP_FEEDERENABLED failed. Error: " + _
@@ -1290,20 +1290,20 @@ Public Class Form1
     ''' file scan.
     ''' </summary>
     Private Sub HardwareBatchScanning(ByVal szFile As String, ByVal rLeft As Single, ByVal rTop As Single, ByVal rRight As Single, ByVal rBottom As Single, ByVal bUI As Boolean, ByVal MultiPage As Boolean, ByVal NumOfPages As Short)
-        Dim rc As Integer, feederreturnCode As Boolean, strResult As String
+        Dim rc As Integer, bFeederEnabled As Boolean, strResult As String
 
         ' Check if feeder is active. 
         ' If feeder is inactive, activate feeder and check error code.
         ' If feeder is active, do not call BiTwain.SetCapabilityOneNumValue() function and check error code for
         ' setting active state.
-        feederreturnCode = BiTwain.GetFeederEnabled
+        bFeederEnabled = BiTwain.GetFeederEnabled
         If BiTwain.ErrorCode <> 0 Then
             LBLIST.Items.Add("Getting current value of CAP_FEEDERENABLED failed. Error: " + _
             BiTwain.GetErrorString(BiTwain.ErrorCode))
             LBLIST.SelectedIndex = LBLIST.Items.Count - 1
             Exit Sub
         End If
-        If Not feederreturnCode Then
+        If Not bFeederEnabled Then
             rc = BiTwain.SetFeederEnable(True)
             If rc <> 0 Then
                 LBLIST.Items.Add("Setting current value of CAP_FEEDERENABLED failed. Error: " + _
