@@ -879,7 +879,7 @@ Public Class Form1
 
         ' Set default values if key entry is missing
         MeasUnits = 0 ' TWUN_INCHES
-        FileFormat = 0 ' TWFF_TIFF
+        FileFormat = Format.TWFF_TIFF
 
         ' Scanning always starts from the blocing dialog.
         BiTwain.SetKeepTwainScanDialogOpen(CheckKeepTwainDialogOpen.Checked)
@@ -934,13 +934,13 @@ Public Class Form1
         ' StartupPath\TEST.jpg.
         If bUseDefault Then
             Select Case FileFormat
-                Case 0, 6
+                Case Format.TWFF_TIFF, Format.TWFF_TIFFMULTI
                     szFile = Application.StartupPath + "\TEST.tif"
-                Case 2
+                Case Format.TWFF_BMP
                     szFile = Application.StartupPath + "\TEST.bmp"
-                Case 4
+                Case Format.TWFF_JFIF
                     szFile = Application.StartupPath + "\TEST.jpg"
-                Case 7
+                Case Format.TWFF_PNG
                     szFile = Application.StartupPath + "\TEST.png"
                 Case Else
                     szFile = Application.StartupPath + "\TEST.bmp"
@@ -1055,9 +1055,9 @@ Public Class Form1
             ' Compression is not offered for hardware batch. The batch compression is only set on
             ' the software batch path.
             BatchFormSett.CBCOMPRESSION.Enabled = False
-            ' Multi-page output is offered only when the file format is 6, the format that also
-            ' gets a .tif default name.
-            If FileFormat <> 6 Then
+            ' Multi-page output is offered only when the file format is TWFF_TIFFMULTI, the format
+            ' that also gets a .tif default name.
+            If FileFormat <> Format.TWFF_TIFFMULTI Then
                 BatchFormSett.CHKSCANMULTIPAGE.Checked = False
                 BatchFormSett.CHKSCANMULTIPAGE.Enabled = False
             End If

@@ -103,16 +103,16 @@ Public Class FormScan
         Dim sdlg As New SaveFileDialog()
         sdlg.Title = "Specify the Output File"
         Select Case m_ImageFormat
-            Case 0, 6
+            Case Format.TWFF_TIFF, Format.TWFF_TIFFMULTI
                 sdlg.Filter = "TIFF File Format (*.TIF)|*.TIF;*.TIFF|All Files (*.*)|*.*"
                 sdlg.DefaultExt = "tif"
-            Case 2
+            Case Format.TWFF_BMP
                 sdlg.Filter = "Bitmap File Format (*.BMP)|*.BMP|All Files (*.*)|*.*"
                 sdlg.DefaultExt = "bmp"
-            Case 4
+            Case Format.TWFF_JFIF
                 sdlg.Filter = "JPEG File Format (*.JPG)|*.JPG|All Files (*.*)|*.*"
                 sdlg.DefaultExt = "jpg"
-            Case 7
+            Case Format.TWFF_PNG
                 sdlg.Filter = "PNG File Format (*.PNG)|*.PNG|All Files (*.*)|*.*"
                 sdlg.DefaultExt = "png"
             ' Unlisted format codes fall back to a bitmap filter.
