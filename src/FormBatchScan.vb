@@ -82,7 +82,7 @@ Public Class FormBatchScan
         SaveFile.CheckPathExists = True
         ' Cancelling the save dialog leaves the earlier path in the box. EDTFILE is read-only, so
         ' this is the only way to change it here.
-        If SaveFile.ShowDialog() = DialogResult.OK = True Then
+        If SaveFile.ShowDialog() = DialogResult.OK Then
             EDTFILE.Text = SaveFile.FileName
         End If
     End Sub
