@@ -1,7 +1,7 @@
 Imports System.Drawing.Imaging
 Imports BitMiracle.LibTiff.Classic
 
-''' <summary>Jobs 12 and 13: software and hardware batches from the feeder of the second source.</summary>
+''' <summary>Software and hardware batches from the feeder of the second source.</summary>
 Public Class BatchTests
     Inherits FormTest
 

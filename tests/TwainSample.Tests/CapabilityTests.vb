@@ -1,4 +1,4 @@
-''' <summary>Jobs 2 to 7: inspect, Get, Get Current, Get Default, Set and Reset a capability.</summary>
+''' <summary>Inspect, Get, Get Current, Get Default, Set and Reset a capability.</summary>
 Public Class CapabilityTests
     Inherits FormTest
 

@@ -1,7 +1,7 @@
 Imports System.Drawing.Imaging
 
 ''' <summary>
-''' Jobs 9, 10, 11 and 14: scans to the display, a file and the clipboard, and scanner errors.
+''' Scans to the display, a file and the clipboard, and scanner errors.
 ''' The first page holds a red square from 1 to 2 inches across and 0 to 1 inch down.
 ''' </summary>
 Public Class ScanTests

@@ -1,4 +1,4 @@
-''' <summary>Jobs 1, 8, 15, 16, 17: the start, the source, the log and the window's own buttons.</summary>
+''' <summary>The start, the source, the log and the window's own buttons.</summary>
 Public Class WindowTests
     Inherits FormTest
 
