@@ -16,12 +16,12 @@ Public Class Form1
     Private m_iBatchPagesCount As Integer
 
     ''' <summary>
-    ''' The StringBuilder passed as lpRetunedString must have a capacity of at least nSize
+    ''' The StringBuilder passed as lpReturnedString must have a capacity of at least nSize
     ''' characters.
     ''' </summary>
     Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" _
    (ByVal lpApplicationName As String, ByVal lpKeyName As String, _
-   ByVal lpDefault As String, ByVal lpRetunedString As System.Text.StringBuilder, _
+   ByVal lpDefault As String, ByVal lpReturnedString As System.Text.StringBuilder, _
    ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" _
       (ByVal lpApplicationName As String, ByVal lpKeyName As String, _
